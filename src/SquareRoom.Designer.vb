@@ -74,6 +74,7 @@ Partial Class SquareRoom
         Me.lbl_RoomName.Name = "lbl_RoomName"
         Me.lbl_RoomName.Size = New System.Drawing.Size(2, 13)
         Me.lbl_RoomName.TabIndex = 5
+        Me.lbl_RoomName.UseCompatibleTextRendering = True
         Me.lbl_RoomName.Visible = False
         '
         'timer_StillSelected

@@ -263,6 +263,30 @@ Public Class frmMain
         End If
     End Sub
     
+    ''' <summary>
+    ''' Attached in New. The left button creates the chosen room shape at the pointer, or with no
+    ''' shape chosen starts a selection rectangle; the right button starts panning the view.
+    ''' </summary>
+    Private Sub pn_Dungeon_MouseDown(sender As Object, e As System.Windows.Forms.MouseEventArgs)
+        If e.Button = Windows.Forms.MouseButtons.Left Then
+            If RoomShape <> enumRoomShapes.None Then
+                RoomCreate(e.X, e.Y)
+            Else
+                StartSelectionRectangle = True
+                SelectionRectangleStart = e.Location
+                SelectionRectangle = New Panel
+                SelectionRectangle.BorderStyle = BorderStyle.FixedSingle
+                SelectionRectangle.BackColor = Color.Transparent
+                SelectionRectangle.Bounds = New Rectangle(e.Location, New Size(0, 0))
+                pn_Dungeon.Controls.Add(SelectionRectangle)
+                SelectionRectangle.BringToFront()
+            End If
+        ElseIf e.Button = Windows.Forms.MouseButtons.Right Then
+            m_PanStartPoint = e.Location
+            pn_Dungeon.Cursor = Cursors.SizeAll
+        End If
+    End Sub
+    
     Private Sub pn_Dungeon_MouseMove(sender As Object, e As System.Windows.Forms.MouseEventArgs) Handles pn_Dungeon.MouseMove        
         If e.Button = Windows.Forms.MouseButtons.Left And StartSelectionRectangle Then
             Dim p As Point = pn_Dungeon.PointToClient(Cursor.Position)
