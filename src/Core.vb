@@ -92,7 +92,7 @@ Public Module Core
         Dim LevelHTML As String = ""
         For Each level In Levels
             Dim CurLevelHTML As String = LCP
-            CreateMapOfLevel(level.Level, RealFolder & "\level" & level.Level & ".png")
+            CreateMapOfLevel(level.Level, IO.Path.Combine(RealFolder, "level" & level.Level & ".png"))
             CurLevelHTML = CurLevelHTML.Replace("%%LevelImage%%", "level" & level.Level & ".png")
             CurLevelHTML = CurLevelHTML.Replace("%%LevelName%%", "Level " & level.Level)
             Dim RoomsHTML As String = ""
@@ -102,7 +102,7 @@ Public Module Core
             For Each room In level.Rooms
                 Dim CurRoomHTML As String = RCP
 
-                If (room.Title.Length = 0) Or room.IsCorridor = True Then
+                If String.IsNullOrEmpty(room.Title) Or room.IsCorridor = True Then
                     'skip
                 Else
                     ' Room text is inserted without HTML encoding; only line feeds are converted.
@@ -220,7 +220,7 @@ Public Module Core
         If window_Data.tc_Data.SelectedTab.Text = "Map" Then
             Map = New Bitmap(frmMain.pn_Dungeon.Width, frmMain.pn_Dungeon.Height, Imaging.PixelFormat.Format32bppPArgb)
             Dim TempRectangle As New Rectangle(0, 0, frmMain.pn_Dungeon.Width, frmMain.pn_Dungeon.Height)
-            frmMain.pn_Dungeon.DrawToBitmap(Map, TempRectangle)
+            DrawWithChildren(frmMain.pn_Dungeon, Map, TempRectangle)
 
             Dim OldMap As Bitmap
             Dim OldMapRender As Graphics
@@ -243,6 +243,18 @@ Public Module Core
 
             GC.Collect()
         End If
+    End Sub
+
+    ''' <summary>
+    ''' Draws a control into area of the bitmap, then each visible child at its place, back to
+    ''' front; under Mono, DrawToBitmap leaves the child controls out.
+    ''' </summary>
+    Private Sub DrawWithChildren(ByVal ctl As Control, ByVal bmp As Bitmap, ByVal area As Rectangle)
+        ctl.DrawToBitmap(bmp, area)
+        For i As Integer = ctl.Controls.Count - 1 To 0 Step -1
+            Dim child As Control = ctl.Controls(i)
+            If child.Visible Then DrawWithChildren(child, bmp, New Rectangle(area.X + child.Left, area.Y + child.Top, child.Width, child.Height))
+        Next
     End Sub
 
     Private Function AddBR(ByVal str As String) As String
@@ -307,7 +319,7 @@ Public Module Core
                 ' room numbering.
                 If room.Title.Length > 0 And room.IsCorridor = False Then
                     pn_Dungeon.Controls.Add(lblRoomNumber)
-                    lblRoomNumber.SendToBack()
+                    lblRoomNumber.BringToFront()
                     roomCount += 1
                 End If
             End If
@@ -316,7 +328,7 @@ Public Module Core
         Map = New Bitmap(pn_Dungeon.Width, pn_Dungeon.Height, Imaging.PixelFormat.Format32bppPArgb)
 
         Dim TempRectangle As New Rectangle(0, 0, pn_Dungeon.Width, pn_Dungeon.Height)
-        pn_Dungeon.DrawToBitmap(Map, TempRectangle)
+        DrawWithChildren(pn_Dungeon, Map, TempRectangle)
 
         Dim OldMap As Bitmap
         Dim OldMapRender As Graphics
