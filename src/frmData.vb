@@ -134,6 +134,8 @@ Public Class frmData
     Private Sub cmb_Levels_SelectedIndexChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmb_Levels.SelectedIndexChanged
         'Set CurrentLevel to the selected index of cmb_Levels
         CurrentLevel = cmb_Levels.Text
+        ' The old level's room control is gone, so it must not stay selected.
+        SelectedRoom = Nothing
 
         'Refresh level
         frmMain.RefreshLevel()

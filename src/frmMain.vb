@@ -49,6 +49,7 @@ Public Class frmMain
             Dim newRoomData As New RoomData
             
             newRoomData.Name = InternalRoomNumber
+            newRoomData.Title = ""
             newRoomData.Items = ""
             newRoomData.Monsters = ""
             newRoomData.Description = ""
@@ -67,6 +68,7 @@ Public Class frmMain
             End If
             
             NewRoom.ShapeFillStyle = newRoomData.FillStyle
+            NewRoom.ShapeBackColor = newRoomData.BackColor
             
             ' Raised only after the room and its data have taken the current number as their name,
             ' so the next room gets a new one.
@@ -170,10 +172,10 @@ Public Class frmMain
                     Case Else
                         CurrentRoom = Nothing
                 End Select
+                ' Counted per entry, deleted ones included, so a room created afterwards gets the
+                ' next index in the list; ClearCanvas sets the count back to 0 before this runs.
+                InternalRoomNumber += 1
                 If CurrentRoom IsNot Nothing Then
-                    ' Counted per loaded room so a room created afterwards gets a number past the
-                    ' loaded ones; ClearCanvas sets the count back to 0 before this runs.
-                    InternalRoomNumber += 1
                     CurrentRoom.Name = rm.Name
                     CurrentRoom.Text = rm.Title
                     CurrentRoom.Size = rm.Size
