@@ -283,6 +283,7 @@ Public Module Core
             lblRoomNumber.Font = New Font("Tahoma", 22, FontStyle.Regular)
             lblRoomNumber.AutoSize = True
             lblRoomNumber.BackColor = Color.White
+            lblRoomNumber.UseCompatibleTextRendering = True
 
             If Not room.Name Is Nothing Then
 

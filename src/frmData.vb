@@ -133,7 +133,7 @@ Public Class frmData
     End Sub
     Private Sub cmb_Levels_SelectedIndexChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmb_Levels.SelectedIndexChanged
         'Set CurrentLevel to the selected index of cmb_Levels
-        CurrentLevel = cmb_Levels.Text
+        CurrentLevel = cmb_Levels.SelectedIndex
         ' The old level's room control is gone, so it must not stay selected.
         SelectedRoom = Nothing
 
