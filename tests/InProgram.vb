@@ -70,6 +70,12 @@ Public Module InProgram
         Return New MouseEventArgs(button, 1, x, y, 0)
     End Function
 
+    ''' <summary>Presses and releases the left button on the shape of a room, as a click does.</summary>
+    Public Sub ClickShape(ByVal shapes As Control)
+        Raise(shapes, "OnMouseDown", Mouse(MouseButtons.Left, 32, 32))
+        Raise(shapes, "OnMouseUp", Mouse(MouseButtons.Left, 32, 32))
+    End Sub
+
     ''' <summary>Lets the program's timers and messages run for the given time.</summary>
     Public Sub Pump(Optional ByVal milliseconds As Integer = 100)
         Dim stopAt As Date = Now.AddMilliseconds(milliseconds)

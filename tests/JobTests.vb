@@ -83,8 +83,7 @@ Public Class JobTests
         Dim hall As SquareRoom = MakeRoom(enumRoomShapes.Square, 100, 100)
         window_Data.txt_RoomName.Text = "Hall"
         Dim well As CircleRoom = MakeRoom(enumRoomShapes.Circle, 400, 400)
-        Raise(hall.ShapeContainer1, "OnMouseDown", Mouse(MouseButtons.Left, 32, 32))
-        Raise(hall.ShapeContainer1, "OnMouseUp", Mouse(MouseButtons.Left, 32, 32))
+        ClickShape(hall.ShapeContainer1)
         Pump()
         Assert.Same(hall, SelectedRoom)
         Assert.Equal(Color.Yellow, hall.Square.BackColor)

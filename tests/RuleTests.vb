@@ -28,8 +28,7 @@ Public Class RuleTests
         Assert.Equal(Color.Blue, solid.Square.BackColor)
         Assert.Equal(Color.Blue, solid.Square.FillColor)
 
-        Raise(solid.ShapeContainer1, "OnMouseDown", Mouse(MouseButtons.Left, 32, 32))
-        Raise(solid.ShapeContainer1, "OnMouseUp", Mouse(MouseButtons.Left, 32, 32))
+        ClickShape(solid.ShapeContainer1)
         Pump()
         Assert.Equal(Color.Yellow, solid.Square.BackColor)
         Assert.Equal(Color.Blue, hatched.Square.BackColor)
@@ -83,8 +82,7 @@ Public Class RuleTests
         MakeRoom(enumRoomShapes.Square, 300, 100)
         Pump()
         Assert.Equal(Color.Blue, room.Square.BackColor)
-        Raise(room.ShapeContainer1, "OnMouseDown", Mouse(MouseButtons.Left, 32, 32))
-        Raise(room.ShapeContainer1, "OnMouseUp", Mouse(MouseButtons.Left, 32, 32))
+        ClickShape(room.ShapeContainer1)
         window_Data.txt_RoomName.Text = "Hall"
         Assert.Equal(Color.Blue, Levels(0).Rooms(0).BackColor)
     End Sub
