@@ -308,7 +308,7 @@ Public Module Core
                 With shpArea
                     .FillColor = Color.Black
                     .Size = room.Size
-                    .Location = room.Location
+                    .Location = New Point(0, 0)
                     .FillStyle = room.FillStyle
 
                     .BackStyle = Microsoft.VisualBasic.PowerPacks.BackStyle.Opaque

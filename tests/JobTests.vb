@@ -270,6 +270,8 @@ Public Class JobTests
             Assert.NotEqual(Color.DimGray.ToArgb(), image.GetPixel((centre.X + 10) * scale, (centre.Y + 10) * scale).ToArgb())
         Next
         Assert.Equal(Color.DimGray.ToArgb(), image.GetPixel(1400 * scale, 128 * scale).ToArgb())
+        ' The circle of Vault is drawn within its square, not beside it.
+        Assert.NotEqual(image.GetPixel(1034 * scale, 1034 * scale), image.GetPixel(1000 * scale, 1000 * scale))
         ' The number label of Hall sits on top of its room and shows its digit.
         Dim light, dark As Integer
         For x As Integer = 100 * scale To 112 * scale

@@ -46,12 +46,11 @@ Public MustInherit Class Shape
     Public Event MouseUp As MouseEventHandler
 
     ''' <summary>
-    ''' Draws the shape; its coordinates are those of the control holding the container, which
-    ''' sits at origin.
+    ''' Draws the shape; its coordinates are those of the container's client area.
     ''' </summary>
-    Friend MustOverride Sub Draw(ByVal g As Graphics, ByVal origin As Point)
+    Friend MustOverride Sub Draw(ByVal g As Graphics)
 
-    Friend Overridable Function HitTest(ByVal p As Point, ByVal origin As Point) As Boolean
+    Friend Overridable Function HitTest(ByVal p As Point) As Boolean
         Return False
     End Function
 
@@ -86,8 +85,8 @@ Public Class LineShape
     Inherits Shape
     Public X1, Y1, X2, Y2 As Integer
 
-    Friend Overrides Sub Draw(ByVal g As Graphics, ByVal origin As Point)
-        g.DrawLine(Pens.Black, X1 - origin.X, Y1 - origin.Y, X2 - origin.X, Y2 - origin.Y)
+    Friend Overrides Sub Draw(ByVal g As Graphics)
+        g.DrawLine(Pens.Black, X1, Y1, X2, Y2)
     End Sub
 End Class
 
@@ -162,14 +161,14 @@ Public MustInherit Class SimpleShape
 
     Protected MustOverride Sub AddOutline(ByVal path As GraphicsPath, ByVal area As Rectangle)
 
-    Private Function GetOutline(ByVal origin As Point) As GraphicsPath
+    Private Function GetOutline() As GraphicsPath
         Dim path As New GraphicsPath
-        AddOutline(path, New Rectangle(m_Location.X - origin.X, m_Location.Y - origin.Y, m_Size.Width, m_Size.Height))
+        AddOutline(path, New Rectangle(m_Location, m_Size))
         Return path
     End Function
 
-    Friend Overrides Sub Draw(ByVal g As Graphics, ByVal origin As Point)
-        Using path As GraphicsPath = GetOutline(origin)
+    Friend Overrides Sub Draw(ByVal g As Graphics)
+        Using path As GraphicsPath = GetOutline()
             If m_BackStyle = BackStyle.Opaque Then g.FillPath(New SolidBrush(m_BackColor), path)
             If m_FillStyle = FillStyle.Solid Then
                 g.FillPath(New SolidBrush(m_FillColor), path)
@@ -181,8 +180,8 @@ Public MustInherit Class SimpleShape
         End Using
     End Sub
 
-    Friend Overrides Function HitTest(ByVal p As Point, ByVal origin As Point) As Boolean
-        Using path As GraphicsPath = GetOutline(origin)
+    Friend Overrides Function HitTest(ByVal p As Point) As Boolean
+        Using path As GraphicsPath = GetOutline()
             Return path.IsVisible(p)
         End Using
     End Function
@@ -268,13 +267,13 @@ Public Class ShapeContainer
         MyBase.OnPaint(e)
         e.Graphics.SmoothingMode = SmoothingMode.AntiAlias
         For Each item As Shape In Shapes
-            item.Draw(e.Graphics, Location)
+            item.Draw(e.Graphics)
         Next
     End Sub
 
     Private Function ShapeAt(ByVal p As Point) As Shape
         For i As Integer = Shapes.Count - 1 To 0 Step -1
-            If Shapes(i).HitTest(p, Location) Then Return Shapes(i)
+            If Shapes(i).HitTest(p) Then Return Shapes(i)
         Next
         Return Nothing
     End Function
