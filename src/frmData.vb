@@ -189,8 +189,8 @@ Public Class frmData
         'Set the initial color
         dlgColor.Color = Color.White
 
-        'Show the dialog box
-        dlgColor.ShowDialog()
+        'Show the dialog box; a cancelled dialog changes nothing
+        If dlgColor.ShowDialog() <> DialogResult.OK Then Exit Sub
 
         'Set pn_BackColor to the selected color
         pn_BackColor.BackColor = dlgColor.Color

@@ -147,6 +147,14 @@ Public Class JobTests
         window_Data.pn_BackColor.BackColor = Color.Red
         Raise(window_Data.pn_BackColor, "OnClick", EventArgs.Empty)
         window_Data.cmb_FillStyle.SelectedIndex = window_Data.cmb_FillStyle.Items.IndexOf("Cross")
+        ' Cancelling the colour dialog, answered here since nobody else can, leaves the colour.
+        Dim answer As New Timer With {.Interval = 500, .Enabled = True}
+        AddHandler answer.Tick, Sub()
+                                    answer.Stop()
+                                    Application.OpenForms.Cast(Of Form)().Single(Function(form) form.Modal).DialogResult = DialogResult.Cancel
+                                End Sub
+        Raise(window_Data.btn_BackColor, "OnClick", EventArgs.Empty)
+        Assert.Equal(Color.Red, window_Data.pn_BackColor.BackColor)
         MakeRoom(enumRoomShapes.Square, 300, 300)
         Pump()
         Assert.Equal(Color.Red, room.Square.BackColor)
