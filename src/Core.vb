@@ -150,7 +150,11 @@ Public Module Core
             ' An empty default namespace, matching the serializer in SaveCrawlNotesFile.
             Dim TextWriter As New System.Xml.Serialization.XmlSerializer(map.GetType, "")
             Dim File As New System.IO.FileStream(filename, IO.FileMode.Open)
-            map = CType(TextWriter.Deserialize(File), SaveFileData)
+            Try
+                map = CType(TextWriter.Deserialize(File), SaveFileData)
+            Catch ex As InvalidOperationException
+                ' Not a map at all: map keeps no version, so it is rejected below.
+            End Try
             File.Close()
             ' A file without a version is rejected by setting Levels to Nothing.
             If Not map.CrawlNotesVersion Is Nothing Then

@@ -221,6 +221,9 @@ Public Class JobTests
         Assert.Equal("Well", room.Text)
         Assert.Equal(New Point(64, 64), room.Location)
         Assert.Equal(file, AutoSaveFileName)
+        IO.File.WriteAllText(file, "<html><body>Not a map</body></html>")
+        LoadCrawlNotesFile(file)
+        Assert.Null(Levels)
     End Sub
 
     <Fact>
