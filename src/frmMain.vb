@@ -300,12 +300,14 @@ Public Class frmMain
                 SelectionRectangle.Left = s.X - SelectionRectangle.Width
             Else
                 SelectionRectangle.Width = p.X - s.X
+                SelectionRectangle.Left = s.X
             End If
             If p.Y <= s.Y Then
                 SelectionRectangle.Height = s.Y - p.Y
                 SelectionRectangle.Top = s.Y - SelectionRectangle.Height
             Else
                 SelectionRectangle.Height = p.Y - s.Y
+                SelectionRectangle.Top = s.Y
             End If
         ElseIf e.Button = Windows.Forms.MouseButtons.Right Then
             Dim NewX As Integer = m_PanStartPoint.X - e.X
