@@ -141,6 +141,7 @@ Public Class CircleRoom
     Private Sub lbl_RoomName_TextChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles lbl_RoomName.TextChanged
         Dim g As Graphics = lbl_RoomName.CreateGraphics()
         lbl_RoomName.Left = Width / 2 - g.MeasureString(lbl_RoomName.Text, lbl_RoomName.Font, 1000).Width / 2
+        g.Dispose()
 
         ' An empty name hides the label, so no empty bordered box shows.
         If lbl_RoomName.Text.Length = 0 Then

@@ -79,7 +79,6 @@ Public Module Core
     ''' each image by bare file name.
     ''' </summary>
     Public Sub SaveCrawlNotesHTMLFile(ByVal filename As String)
-        Dim instream As StreamWriter = New StreamWriter(filename)
         Dim LCP As String, RCP As String, HCP As String, fHTML As String, RealFolder As String
         RealFolder = My.Computer.FileSystem.GetFileInfo(filename).DirectoryName
         LCP = GetExternalHTML("level.html") : If LCP.Length = 0 Then LCP = My.Resources.level
@@ -138,6 +137,8 @@ Public Module Core
         Next
         fHTML = fHTML.Replace("%%LevelLoop%%", LevelHTML)
 
+        ' Opened only once the page is built, so a failed export leaves no open, empty file.
+        Dim instream As StreamWriter = New StreamWriter(filename)
         instream.Write(fHTML)
         instream.Close()
         instream = Nothing
@@ -210,9 +211,9 @@ Public Module Core
         ' is reported by message box only.
         Try
             Dim TextWriter As New System.Xml.Serialization.XmlSerializer(MapToSave.GetType, "")
-            Dim File As New System.IO.FileStream(filename, IO.FileMode.Create)
-            TextWriter.Serialize(File, MapToSave)
-            File.Close()
+            Using File As New System.IO.FileStream(filename, IO.FileMode.Create)
+                TextWriter.Serialize(File, MapToSave)
+            End Using
             MapToSave = New SaveFileData
         Catch
             MsgBox("An error occurred while trying to save this map.", MsgBoxStyle.Critical)
@@ -350,6 +351,10 @@ Public Module Core
         OldMapRender.DrawImage(Map, 0, 0, OldMap.Width, OldMap.Height)
         OldMap.Save(filename, Imaging.ImageFormat.Png)
 
+        OldMapRender.Dispose()
+        OldMap.Dispose()
+        Map.Dispose()
+        pn_Dungeon.Dispose()
         OldMap = Nothing
         OldMapRender = Nothing
 
@@ -374,6 +379,7 @@ Public Module Core
         If My.Computer.FileSystem.FileExists(Application.StartupPath & "\" & filename) Then
             Dim inStream As New StreamReader(Application.StartupPath & "\" & filename)
             HTML = inStream.ReadToEnd
+            inStream.Close()
         End If
 
         Return HTML

@@ -157,6 +157,7 @@ Public Class SquareRoom
 
         ' Centres on the measured text width, with 1000 as the wrap width used for measuring.
         lbl_RoomName.Left = (Me.Width / 2) - (G.MeasureString(lbl_RoomName.Text, lbl_RoomName.Font, 1000).Width / 2)
+        G.Dispose()
 
         ' Hidden when empty, so no bare bordered box shows.
         If lbl_RoomName.Text.Length = 0 Then

@@ -252,7 +252,7 @@ Public Class frmMain
     
     Private Sub ClearCanvas
         Do Until pn_Dungeon.Controls.Count = 0
-            pn_Dungeon.Controls.RemoveAt(0)
+            pn_Dungeon.Controls(0).Dispose()
         Loop
         InternalRoomNumber = 0
     End Sub
