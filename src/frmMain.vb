@@ -337,7 +337,7 @@ Public Class frmMain
         FirstLoad = True
         pn_Dungeon.Hide()
         Do Until pn_Dungeon.Controls.Count = 0
-            pn_Dungeon.Controls.RemoveAt(0)
+            pn_Dungeon.Controls(0).Dispose()
         Loop        
         pn_Dungeon.Show()
         Do Until window_Data.cmb_Levels.Items.Count = 0
