@@ -4,7 +4,7 @@ Public Class CrawlCanvas
     Inherits System.Windows.Forms.Panel
 
     Public newLocation As New Point
-    Private Sub Class1_Scroll(ByVal sender As Object, ByVal e As System.Windows.Forms.ScrollEventArgs) Handles Me.Scroll
+    Private Sub CrawlCanvas_Scroll(ByVal sender As Object, ByVal e As System.Windows.Forms.ScrollEventArgs) Handles Me.Scroll
 
         newLocation.X = Me.DisplayRectangle.X
         newLocation.Y = Me.DisplayRectangle.Y

@@ -29,7 +29,7 @@ Public Class SquareRoom
         End Set
     End Property
 
-    Private Sub CircleRoom_MouseUp(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles Me.MouseUp
+    Private Sub SquareRoom_MouseUp(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles Me.MouseUp
         ProcessRoomMouseUp(sender, e)
     End Sub
 
@@ -46,7 +46,7 @@ Public Class SquareRoom
         pn_Resize.Left = Me.Width - pn_Resize.Width
     End Sub
 
-    Private Sub Circle_MouseDown(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles Square.MouseDown
+    Private Sub Square_MouseDown(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles Square.MouseDown
         ProcessRoomMouseDown(sender, e)
     End Sub
     Private Sub lbl_RoomName_MouseDown(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles lbl_RoomName.MouseDown
@@ -96,10 +96,10 @@ Public Class SquareRoom
         End If
     End Sub
 
-    Private Sub Circle_MouseMove(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles Square.MouseMove
+    Private Sub Square_MouseMove(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles Square.MouseMove
         ProcessRoomMouseMove(sender, e)
     End Sub
-    Private Sub Circle_MouseUp(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles Square.MouseUp
+    Private Sub Square_MouseUp(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles Square.MouseUp
         ProcessRoomMouseUp(sender, e)
     End Sub
 

@@ -25,11 +25,11 @@ Public Class frmData
         'Call the create room for the currently selected map location
         frmMain.RoomCreate(-1, -1)
     End Sub
-    Private Sub os_RoomShape_MouseEnter(ByVal sender As Object, ByVal e As System.EventArgs) Handles os_CircleRoom.MouseEnter, rs_SquareRoom.MouseEnter
+    Private Sub RoomShape_MouseEnter(ByVal sender As Object, ByVal e As System.EventArgs) Handles os_CircleRoom.MouseEnter, rs_SquareRoom.MouseEnter
         'If the shape is currently selected, don't do anything
         If CType(sender.backcolor, Color) <> Color.Yellow Then sender.BackColor = Color.SkyBlue
     End Sub
-    Private Sub os_RoomShape_MouseLeave(ByVal sender As Object, ByVal e As System.EventArgs) Handles os_CircleRoom.MouseLeave, rs_SquareRoom.MouseLeave
+    Private Sub RoomShape_MouseLeave(ByVal sender As Object, ByVal e As System.EventArgs) Handles os_CircleRoom.MouseLeave, rs_SquareRoom.MouseLeave
         'Determine if the backcolour is yellow
         If CType(sender.backcolor, Color) <> Color.Yellow Then sender.BackColor = Color.White
     End Sub
