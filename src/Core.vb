@@ -79,18 +79,18 @@ Public Module Core
     ''' each image by bare file name.
     ''' </summary>
     Public Sub SaveCrawlNotesHTMLFile(ByVal filename As String)
-        Dim LCP As String, RCP As String, HCP As String, fHTML As String, RealFolder As String
+        Dim LevelTemplate As String, RoomTemplate As String, MainTemplate As String, fHTML As String, RealFolder As String
         RealFolder = My.Computer.FileSystem.GetFileInfo(filename).DirectoryName
-        LCP = GetExternalHTML("level.html") : If LCP.Length = 0 Then LCP = My.Resources.level
-        RCP = GetExternalHTML("room.html") : If RCP.Length = 0 Then RCP = My.Resources.room
-        HCP = GetExternalHTML("main.html") : If HCP.Length = 0 Then HCP = My.Resources.main
+        LevelTemplate = GetExternalHTML("level.html") : If LevelTemplate.Length = 0 Then LevelTemplate = My.Resources.level
+        RoomTemplate = GetExternalHTML("room.html") : If RoomTemplate.Length = 0 Then RoomTemplate = My.Resources.room
+        MainTemplate = GetExternalHTML("main.html") : If MainTemplate.Length = 0 Then MainTemplate = My.Resources.main
 
-        fHTML = HCP
+        fHTML = MainTemplate
 
 
         Dim LevelHTML As String = ""
         For Each level In Levels
-            Dim CurLevelHTML As String = LCP
+            Dim CurLevelHTML As String = LevelTemplate
             CreateMapOfLevel(level.Level, IO.Path.Combine(RealFolder, "level" & level.Level & ".png"))
             CurLevelHTML = CurLevelHTML.Replace("%%LevelImage%%", "level" & level.Level & ".png")
             CurLevelHTML = CurLevelHTML.Replace("%%LevelName%%", "Level " & level.Level)
@@ -99,7 +99,7 @@ Public Module Core
             ' CreateMapOfLevel.
             Dim roomCounter As Integer = 1
             For Each room In level.Rooms
-                Dim CurRoomHTML As String = RCP
+                Dim CurRoomHTML As String = RoomTemplate
 
                 If String.IsNullOrEmpty(room.Title) Or room.IsCorridor = True Then
                     'skip
@@ -138,10 +138,10 @@ Public Module Core
         fHTML = fHTML.Replace("%%LevelLoop%%", LevelHTML)
 
         ' Opened only once the page is built, so a failed export leaves no open, empty file.
-        Dim instream As StreamWriter = New StreamWriter(filename)
-        instream.Write(fHTML)
-        instream.Close()
-        instream = Nothing
+        Dim outStream As StreamWriter = New StreamWriter(filename)
+        outStream.Write(fHTML)
+        outStream.Close()
+        outStream = Nothing
     End Sub
 
     Public Sub LoadCrawlNotesFile(ByVal filename As String)
@@ -149,10 +149,10 @@ Public Module Core
         If My.Computer.FileSystem.FileExists(filename) Then
             Dim map As New SaveFileData
             ' An empty default namespace, matching the serializer in SaveCrawlNotesFile.
-            Dim TextWriter As New System.Xml.Serialization.XmlSerializer(map.GetType, "")
+            Dim Serializer As New System.Xml.Serialization.XmlSerializer(map.GetType, "")
             Dim File As New System.IO.FileStream(filename, IO.FileMode.Open)
             Try
-                map = CType(TextWriter.Deserialize(File), SaveFileData)
+                map = CType(Serializer.Deserialize(File), SaveFileData)
             Catch ex As InvalidOperationException
                 ' Not a map at all: map keeps no version, so it is rejected below.
             End Try
@@ -210,9 +210,9 @@ Public Module Core
         ' FileMode.Create replaces an existing file. Any error, including building the serializer,
         ' is reported by message box only.
         Try
-            Dim TextWriter As New System.Xml.Serialization.XmlSerializer(MapToSave.GetType, "")
+            Dim Serializer As New System.Xml.Serialization.XmlSerializer(MapToSave.GetType, "")
             Using File As New System.IO.FileStream(filename, IO.FileMode.Create)
-                TextWriter.Serialize(File, MapToSave)
+                Serializer.Serialize(File, MapToSave)
             End Using
             MapToSave = New SaveFileData
         Catch
@@ -227,22 +227,22 @@ Public Module Core
             Dim TempRectangle As New Rectangle(0, 0, frmMain.pn_Dungeon.Width, frmMain.pn_Dungeon.Height)
             DrawWithChildren(frmMain.pn_Dungeon, Map, TempRectangle)
 
-            Dim OldMap As Bitmap
-            Dim OldMapRender As Graphics
+            Dim ScaledMap As Bitmap
+            Dim ScaledMapRender As Graphics
 
             ' The panel snapshot is scaled to the size of the preview box.
-            OldMap = New Bitmap(window_Data.pb_Map.Width, window_Data.pb_Map.Height, Imaging.PixelFormat.Format32bppPArgb)
-            OldMapRender = Graphics.FromImage(OldMap)
-            OldMapRender.CompositingQuality = Drawing2D.CompositingQuality.HighSpeed
-            OldMapRender.InterpolationMode = Drawing2D.InterpolationMode.High
-            OldMapRender.SmoothingMode = Drawing2D.SmoothingMode.HighQuality
-            OldMapRender.CompositingMode = Drawing2D.CompositingMode.SourceOver
-            OldMapRender.DrawImage(Map, 0, 0, OldMap.Width, OldMap.Height)
+            ScaledMap = New Bitmap(window_Data.pb_Map.Width, window_Data.pb_Map.Height, Imaging.PixelFormat.Format32bppPArgb)
+            ScaledMapRender = Graphics.FromImage(ScaledMap)
+            ScaledMapRender.CompositingQuality = Drawing2D.CompositingQuality.HighSpeed
+            ScaledMapRender.InterpolationMode = Drawing2D.InterpolationMode.High
+            ScaledMapRender.SmoothingMode = Drawing2D.SmoothingMode.HighQuality
+            ScaledMapRender.CompositingMode = Drawing2D.CompositingMode.SourceOver
+            ScaledMapRender.DrawImage(Map, 0, 0, ScaledMap.Width, ScaledMap.Height)
 
-            window_Data.pb_Map.BackgroundImage = OldMap
+            window_Data.pb_Map.BackgroundImage = ScaledMap
 
-            OldMap = Nothing
-            OldMapRender = Nothing
+            ScaledMap = Nothing
+            ScaledMapRender = Nothing
 
             Map = Nothing
 
@@ -336,27 +336,27 @@ Public Module Core
         Dim TempRectangle As New Rectangle(0, 0, pn_Dungeon.Width, pn_Dungeon.Height)
         DrawWithChildren(pn_Dungeon, Map, TempRectangle)
 
-        Dim OldMap As Bitmap
-        Dim OldMapRender As Graphics
+        Dim ScaledMap As Bitmap
+        Dim ScaledMapRender As Graphics
 
         ' The 2048-pixel panel is scaled to 600 x 600, about 0.29 times, so a 160-pixel room shows
         ' as about 47 pixels.
-        OldMap = New Bitmap(600, 600, Imaging.PixelFormat.Format32bppPArgb)
-        OldMapRender = Graphics.FromImage(OldMap)
+        ScaledMap = New Bitmap(600, 600, Imaging.PixelFormat.Format32bppPArgb)
+        ScaledMapRender = Graphics.FromImage(ScaledMap)
 
-        OldMapRender.CompositingQuality = Drawing2D.CompositingQuality.HighSpeed
-        OldMapRender.InterpolationMode = Drawing2D.InterpolationMode.High
-        OldMapRender.SmoothingMode = Drawing2D.SmoothingMode.HighQuality
-        OldMapRender.CompositingMode = Drawing2D.CompositingMode.SourceOver
-        OldMapRender.DrawImage(Map, 0, 0, OldMap.Width, OldMap.Height)
-        OldMap.Save(filename, Imaging.ImageFormat.Png)
+        ScaledMapRender.CompositingQuality = Drawing2D.CompositingQuality.HighSpeed
+        ScaledMapRender.InterpolationMode = Drawing2D.InterpolationMode.High
+        ScaledMapRender.SmoothingMode = Drawing2D.SmoothingMode.HighQuality
+        ScaledMapRender.CompositingMode = Drawing2D.CompositingMode.SourceOver
+        ScaledMapRender.DrawImage(Map, 0, 0, ScaledMap.Width, ScaledMap.Height)
+        ScaledMap.Save(filename, Imaging.ImageFormat.Png)
 
-        OldMapRender.Dispose()
-        OldMap.Dispose()
+        ScaledMapRender.Dispose()
+        ScaledMap.Dispose()
         Map.Dispose()
         pn_Dungeon.Dispose()
-        OldMap = Nothing
-        OldMapRender = Nothing
+        ScaledMap = Nothing
+        ScaledMapRender = Nothing
 
         Map = Nothing
 
