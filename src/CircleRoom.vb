@@ -99,7 +99,6 @@ Public Class CircleRoom
     End Sub
 
     Private Sub ProcessRoomMouseMove(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs)
-        Dim MLoc As Point = PointToClient(Cursor.Position)
 
     End Sub
 

@@ -122,7 +122,6 @@ Public Class SquareRoom
         Core.CreateMap()
     End Sub
     Private Sub ProcessRoomMouseMove(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs)
-        Dim RoomOrigin As Point = Me.PointToClient(Cursor.Position)
 
     End Sub
 

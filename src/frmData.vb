@@ -39,17 +39,15 @@ Public Class frmData
         rs_SquareRoom.BackColor = Color.Yellow
         pn_BackColor.BackColor = Color.White
 
-        Dim StartPosition As Integer
         Dim FillStyleList() As String = [Enum].GetNames(GetType(FillStyle))
-        Dim FillStyle As String
+        Dim StyleName As String
 
         'Fill cmb_FillStyle
-        For Each FillStyle In FillStyleList
-            If FillStyle <> "Transparent" Then cmb_FillStyle.Items.Add(FillStyle)
-            If FillStyle = "Percent20" Then StartPosition = cmb_FillStyle.Items.Count - 1
+        For Each StyleName In FillStyleList
+            If StyleName <> "Transparent" Then cmb_FillStyle.Items.Add(StyleName)
             ' SolidIndex is a position in the combo box. Because Transparent is left out,
             ' positions need not match the enum's values.
-            If FillStyle = "Solid" Then SolidIndex = cmb_FillStyle.Items.Count - 1
+            If StyleName = "Solid" Then SolidIndex = cmb_FillStyle.Items.Count - 1
         Next
         'Select the default (Solid) index on the fill style combobox
         cmb_FillStyle.SelectedIndex = SolidIndex
