@@ -6,7 +6,7 @@ Imports System.Net
 Public Class JobTests
 
     <Fact>
-    Public Sub J1_StartShowsAnEmptyMapAndTheToolWindow()
+    Public Sub StartShowsAnEmptyMapAndTheToolWindow()
         If RunInProgram(Me) IsNot Nothing Then Return
         Assert.True(Canvas.Visible And window_Data.Visible)
         Assert.Equal(New Size(2048, 2048), Canvas.pn_Dungeon.Size)
@@ -25,8 +25,8 @@ Public Class JobTests
     End Sub
 
     <Fact>
-    Public Sub J2_AFileOnTheCommandLineOpens()
-        Dim map As String = IO.Path.Combine(IO.Path.GetTempPath(), "J2 map.cnx")
+    Public Sub AFileOnTheCommandLineOpens()
+        Dim map As String = IO.Path.Combine(IO.Path.GetTempPath(), "command line map.cnx")
         IO.File.WriteAllText(map, "<SaveFileData><CrawlNotesVersion>2.1 beta</CrawlNotesVersion><Levels><LevelData><Level>0</Level><Rooms>" &
             "<RoomData><Name>0</Name><Size><Width>64</Width><Height>48</Height></Size><Location><X>32</X><Y>48</Y></Location>" &
             "<Shape>Square</Shape><FillStyle>Solid</FillStyle><HTMLBackColor>#FF0000</HTMLBackColor><Title>Hall</Title></RoomData>" &
@@ -42,7 +42,7 @@ Public Class JobTests
     End Sub
 
     <Fact>
-    Public Sub J3_TheChosenShapeIsYellowAndTheHoveredOneSkyBlue()
+    Public Sub TheChosenShapeIsYellowAndTheHoveredOneSkyBlue()
         If RunInProgram(Me) IsNot Nothing Then Return
         Dim toolbar As Microsoft.VisualBasic.PowerPacks.ShapeContainer = window_Data.ShapeContainer1
         Raise(toolbar, "OnMouseClick", Mouse(MouseButtons.Left, 64, 28))
@@ -57,7 +57,7 @@ Public Class JobTests
     End Sub
 
     <Fact>
-    Public Sub J4_RoomsComeFromTheToolbarAndFromACanvasClick()
+    Public Sub RoomsComeFromTheToolbarAndFromACanvasClick()
         If RunInProgram(Me) IsNot Nothing Then Return
         Raise(window_Data.ShapeContainer1, "OnMouseDoubleClick", Mouse(MouseButtons.Left, 24, 28))
         Dim square As SquareRoom = SelectedRoom
@@ -78,7 +78,7 @@ Public Class JobTests
     End Sub
 
     <Fact>
-    Public Sub J5_AClickedRoomIsSelectedAndItsDetailsShown()
+    Public Sub AClickedRoomIsSelectedAndItsDetailsShown()
         If RunInProgram(Me) IsNot Nothing Then Return
         Dim hall As SquareRoom = MakeRoom(enumRoomShapes.Square, 100, 100)
         window_Data.txt_RoomName.Text = "Hall"
@@ -93,7 +93,7 @@ Public Class JobTests
     End Sub
 
     <Fact>
-    Public Sub J6_RoomsMoveAndResizeOnTheGrid()
+    Public Sub RoomsMoveAndResizeOnTheGrid()
         If RunInProgram(Me) IsNot Nothing Then Return
         Dim room As SquareRoom = MakeRoom(enumRoomShapes.Square, 132, 132)
         Assert.Equal(New Point(96, 96), room.Location)
@@ -113,7 +113,7 @@ Public Class JobTests
     End Sub
 
     <Fact>
-    Public Sub J7_DeleteRemovesTheSelectedRoom()
+    Public Sub DeleteRemovesTheSelectedRoom()
         If RunInProgram(Me) IsNot Nothing Then Return
         Dim room As Control = MakeRoom(enumRoomShapes.Square, 100, 100)
         Raise(Canvas, "OnKeyDown", New KeyEventArgs(Keys.Delete))
@@ -123,7 +123,7 @@ Public Class JobTests
     End Sub
 
     <Fact>
-    Public Sub J8_RoomNotesAreStoredAsTyped()
+    Public Sub RoomNotesAreStoredAsTyped()
         If RunInProgram(Me) IsNot Nothing Then Return
         Dim room As Control = MakeRoom(enumRoomShapes.Circle, 100, 100)
         window_Data.txt_RoomName.Text = "Hall"
@@ -141,7 +141,7 @@ Public Class JobTests
     End Sub
 
     <Fact>
-    Public Sub J9_TheSelectedRoomTakesTheColourAndFillStyle()
+    Public Sub TheSelectedRoomTakesTheColourAndFillStyle()
         If RunInProgram(Me) IsNot Nothing Then Return
         Dim room As SquareRoom = MakeRoom(enumRoomShapes.Square, 100, 100)
         window_Data.pn_BackColor.BackColor = Color.Red
@@ -164,7 +164,7 @@ Public Class JobTests
     End Sub
 
     <Fact>
-    Public Sub J10_LevelsAreAddedAndPicked()
+    Public Sub LevelsAreAddedAndPicked()
         If RunInProgram(Me) IsNot Nothing Then Return
         window_Data.tc_Data.SelectedTab = window_Data.MapTab
         Raise(window_Data.btn_AddLevel, "OnClick", EventArgs.Empty)
@@ -180,7 +180,7 @@ Public Class JobTests
     End Sub
 
     <Fact>
-    Public Sub J11_TheMapTabPreviewsTheLevel()
+    Public Sub TheMapTabPreviewsTheLevel()
         If RunInProgram(Me) IsNot Nothing Then Return
         MakeRoom(enumRoomShapes.Square, 352, 352)
         window_Data.tc_Data.SelectedTab = window_Data.MapTab
@@ -191,7 +191,7 @@ Public Class JobTests
     End Sub
 
     <Fact>
-    Public Sub J12_SaveWritesTheMapAndLaterChangesAreSavedAgain()
+    Public Sub SaveWritesTheMapAndLaterChangesAreSavedAgain()
         If RunInProgram(Me) IsNot Nothing Then Return
         Dim file As String = IO.Path.GetTempFileName()
         MakeRoom(enumRoomShapes.Square, 100, 100)
@@ -205,7 +205,7 @@ Public Class JobTests
     End Sub
 
     <Fact>
-    Public Sub J13_LoadBringsBackLevelsAndRooms()
+    Public Sub LoadBringsBackLevelsAndRooms()
         If RunInProgram(Me) IsNot Nothing Then Return
         Dim file As String = IO.Path.GetTempFileName()
         MakeRoom(enumRoomShapes.Circle, 100, 100)
@@ -227,7 +227,7 @@ Public Class JobTests
     End Sub
 
     <Fact>
-    Public Sub J14_NewStartsAnEmptyMap()
+    Public Sub NewStartsAnEmptyMap()
         If RunInProgram(Me) IsNot Nothing Then Return
         MakeRoom(enumRoomShapes.Square, 100, 100)
         Raise(window_Data.btn_AddLevel, "OnClick", EventArgs.Empty)
@@ -242,7 +242,7 @@ Public Class JobTests
     End Sub
 
     <Fact>
-    Public Sub J15_TheHandbookNumbersTitledRoomsAndDrawsEachLevel()
+    Public Sub TheHandbookNumbersTitledRoomsAndDrawsEachLevel()
         If RunInProgram(Me) IsNot Nothing Then Return
         Dim folder As String = IO.Directory.CreateDirectory(IO.Path.Combine(IO.Path.GetTempPath(), IO.Path.GetRandomFileName())).FullName
         window_Data.pn_BackColor.BackColor = Color.Red
@@ -294,14 +294,14 @@ Public Class JobTests
     End Sub
 
     <Fact>
-    Public Sub J16_ExitEndsTheProgram()
+    Public Sub ExitEndsTheProgram()
         If RunInProgram(Me) IsNot Nothing Then Return
         Application.Exit()
         Assert.Empty(Application.OpenForms.Cast(Of Form)())
     End Sub
 
     <Fact>
-    Public Sub J17_TheVersionCheckReturnsWhatTheServerOffers()
+    Public Sub TheVersionCheckReturnsWhatTheServerOffers()
         Dim file As String = IO.Path.GetTempFileName()
         IO.File.WriteAllText(file, "2.2")
         Dim probe As New Sockets.TcpListener(IPAddress.Loopback, 0)
@@ -324,7 +324,7 @@ Public Class JobTests
     End Sub
 
     <Fact>
-    Public Sub J17_TheNewVersionLabelOpensTheAppsPageThroughExplorer()
+    Public Sub TheNewVersionLabelOpensTheAppsPageThroughExplorer()
         Dim output As String = RunInProgram(Me)
         If output IsNot Nothing Then
             Assert.Contains("http://www.notes-home.example/apps/", output)
@@ -335,7 +335,7 @@ Public Class JobTests
     End Sub
 
     <Fact>
-    Public Sub J18_RightDragPansAndLeftDragDrawsASelection()
+    Public Sub RightDragPansAndLeftDragDrawsASelection()
         If RunInProgram(Me) IsNot Nothing Then Return
         Dim scroller As CrawlCanvas = Canvas.pn_Dungeon.Parent
         Raise(Canvas.pn_Dungeon, "OnMouseDown", Mouse(MouseButtons.Right, 300, 300))
